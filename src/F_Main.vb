@@ -155,7 +155,7 @@ Public Class F_Main
 
         '-------------------------------
         '## get active line
-        Dim intLineIndex As Integer = Me.TXT_Preview.GetLineFromCharIndex(Me.TXT_Preview.GetFirstCharIndexOfCurrentLine())
+        Dim intLineIndex As Integer = getPreviewLineIndex(Me.TXT_Preview.GetFirstCharIndexOfCurrentLine())
 
         ' The caret line index picks the same line out of the preview text. getLineArr trims it
         ' before splitting.
@@ -174,6 +174,13 @@ Public Class F_Main
         If strLineArr.GetUpperBound(0) >= 4 Then Me.TXT_COL05.Text = strLineArr(4)
 
     End Sub
+
+    ' The index of the preview line that starts at CharIndex, counted from the line breaks before
+    ' it, picks the same line out of Text.Split as on Windows. Mono's GetLineFromCharIndex counts
+    ' lines from 1.
+    Private Function getPreviewLineIndex(ByVal CharIndex As Integer) As Integer
+        Return Me.TXT_Preview.Text.Substring(0, CharIndex).Split(vbCr).Length - 1
+    End Function
 
     Private Sub CMD_START_Click(sender As Object, e As EventArgs) Handles CMD_START.Click
 
@@ -465,11 +472,13 @@ Public Class F_Main
 
     Private Sub TXT_BlockName_Prefix_TextChanged(sender As Object, e As EventArgs) Handles TXT_BlockName_Prefix.TextChanged
         My.Settings.BlockName_Prefix = Me.TXT_BlockName_Prefix.Text.Trim
+        My.Settings.Save()
         updateBlockNamePreview()
     End Sub
 
     Private Sub TXT_BlockName_Suffix_TextChanged(sender As Object, e As EventArgs) Handles TXT_BlockName_Suffix.TextChanged
         My.Settings.BlockName_Suffix = Me.TXT_BlockName_Suffix.Text.Trim
+        My.Settings.Save()
         updateBlockNamePreview()
     End Sub
 
@@ -527,7 +536,7 @@ Public Class F_Main
         Try
             '-------------------------------
             '## get active line
-            Dim intLineIndex As Integer = Me.TXT_Preview.GetLineFromCharIndex(Me.TXT_Preview.GetFirstCharIndexOfCurrentLine())
+            Dim intLineIndex As Integer = getPreviewLineIndex(Me.TXT_Preview.GetFirstCharIndexOfCurrentLine())
             Dim strLine As String = Me.TXT_Preview.Text.Split(vbCrLf)(intLineIndex)
 
             Dim arrValueTypeIndexes As Integer() = {Me.COMB_COL01.SelectedIndex, _
@@ -553,7 +562,7 @@ Public Class F_Main
 
 
         Dim intPrevCaretIndex As Integer = Me.TXT_Preview.GetFirstCharIndexOfCurrentLine()
-        Dim intLineIndex As Integer = Me.TXT_Preview.GetLineFromCharIndex(intPrevCaretIndex)
+        Dim intLineIndex As Integer = getPreviewLineIndex(intPrevCaretIndex)
 
         Dim strLine As String = Me.TXT_Preview.Text.Split(vbCrLf)(intLineIndex)
 

@@ -13,14 +13,14 @@ Public Class AppLoadTests
   <Test>
   Public Sub InitializeShowsLicenceErrorAndThrows()
     Dim objError As Exception = Nothing
-    Dim colCaptions As List(Of String) = CloseModalBoxes(Sub()
+    Dim colTexts As List(Of String) = CloseModalBoxes(Sub()
                                                           Try
                                                             Call New AppLoad.ExtApplication().Initialize()
                                                           Catch ex As Exception
                                                             objError = ex
                                                           End Try
                                                         End Sub)
-    Assert.That(colCaptions, [Is].EqualTo({"License test TORTERIOPntImport"}))
+    Assert.That(colTexts.Single, Does.StartWith("Error activating TORTERIOPntImport-License"))
     Assert.That(objError.Message, [Is].EqualTo("Error activating TORTERIOPntImport-License"))
     Assert.That(OpenDialogs(), [Is].Empty)
   End Sub
