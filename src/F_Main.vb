@@ -758,7 +758,7 @@ Public Class F_Main
 
             If SUCCESS AndAlso PNR_hasToExist Then SUCCESS = pPNR IsNot Nothing AndAlso pPNR.Trim.Length > 0
             If SUCCESS Then
-                If CODE_hasToExist AndAlso Not String.IsNullOrEmpty(pCODE) Then SUCCESS = pCODE.Trim.Length > 0
+                If CODE_hasToExist Then SUCCESS = pCODE IsNot Nothing AndAlso pCODE.Trim.Length > 0
             End If
 
             Return SUCCESS
