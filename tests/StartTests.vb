@@ -25,7 +25,7 @@ Public Class StartTests
   ''' A block file as DXF text, with an attribute definition for each tag and default text.
   ''' </summary>
   Private Sub WriteBlock(ByVal Name As String, ByVal ParamArray TagsAndDefaults() As String)
-    Dim strDxf As String = "0" & vbCrLf & "SECTION" & vbCrLf & "2" & vbCrLf & "ENTITIES" & vbCrLf & "0" & vbCrLf & "LINE" & vbCrLf & "10" & vbCrLf & "1.0" & vbCrLf
+    Dim strDxf As String = "0" & vbCrLf & "SECTION" & vbCrLf & "2" & vbCrLf & "ENTITIES" & vbCrLf
     For intI As Integer = 0 To TagsAndDefaults.Length - 1 Step 2
       strDxf &= "0" & vbCrLf & "ATTDEF" & vbCrLf & "2" & vbCrLf & TagsAndDefaults(intI) & vbCrLf & "1" & vbCrLf & TagsAndDefaults(intI + 1) & vbCrLf
     Next
