@@ -124,7 +124,7 @@ Public Class F_Main
                 Try
                     Me.TXT_Preview.SuspendLayout()
                     Me.TXT_Preview.Clear()
-                    Me.TXT_Preview.AppendText(My.Computer.FileSystem.ReadAllText(objFi.FullName))
+                    Me.TXT_Preview.AppendText(My.Computer.FileSystem.ReadAllText(objFi.FullName).Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf))
                     Me.TXT_Preview.Select(0, 0)
                     Me.TXT_Preview.ScrollToCaret()
                     Me.TXT_Preview.ResumeLayout()
@@ -203,9 +203,9 @@ Public Class F_Main
 
                 strFile = Me.TXT_Filename.Text.Trim
                 If My.Computer.FileSystem.FileExists(strFile) Then
-                    ' The file is split on CR+LF only and blank lines are dropped, so strLinecount
+                    ' The file is split on CR+LF or LF and blank lines are dropped, so strLinecount
                     ' counts non-empty lines, not line numbers in the file.
-                    strFileLines = My.Computer.FileSystem.ReadAllText(strFile).Split(New String() {vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+                    strFileLines = My.Computer.FileSystem.ReadAllText(strFile).Split(New String() {vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
 
                     If strFileLines IsNot Nothing AndAlso Not strFileLines.GetUpperBound(0) < 0 Then
                         '## ok (min. 1 line?)

@@ -138,8 +138,8 @@ Partial Public Class AppLoad
             For Each AttDefID As ObjectId In BlockDef
               Dim obj As Entity = TrAct.GetObject(AttDefID, OpenMode.ForRead, True, True)
               ' An attribute counts only when its type name equals AttributeDefinition exactly;
-              ' derived types are skipped.
-              If obj.GetType().ToString() = GetType(AttributeDefinition).ToString() Then
+              ' derived types are skipped, and so are constant ones, which the definition shows.
+              If obj.GetType().ToString() = GetType(AttributeDefinition).ToString() AndAlso Not CType(obj, AttributeDefinition).Constant Then
                 Dim BlockAttDef As AttributeDefinition = CType(obj, AttributeDefinition)
                 Dim BlockAttRef As New AttributeReference
 

@@ -123,6 +123,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
     Public Property Tag As String
     Public Property TextString As String
     Public Property Position As Point3d
+    Public Property Constant As Boolean
   End Class
 
   Public Class AttributeReference
@@ -261,7 +262,8 @@ Namespace Autodesk.AutoCAD.DatabaseServices
 
     ''' <summary>
     ''' Reads a DXF file into model space: each ATTDEF entity becomes an AttributeDefinition with
-    ''' its tag (code 2), default text (code 1) and position (codes 10, 20, 30). The file stays
+    ''' its tag (code 2), default text (code 1), position (codes 10, 20, 30) and
+    ''' flag Constant (code 70, bit 2). The file stays
     ''' open with Share until CloseInput.
     ''' </summary>
     Public Sub ReadDwgFile(ByVal FileName As String, ByVal Share As IO.FileShare, ByVal AllowCPConversion As Boolean, ByVal Password As String)
@@ -286,6 +288,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
           Case 10 : If objAttDef IsNot Nothing Then objAttDef.Position = New Point3d(Double.Parse(strValue, CultureInfo.InvariantCulture), objAttDef.Position.Y, objAttDef.Position.Z)
           Case 20 : If objAttDef IsNot Nothing Then objAttDef.Position = New Point3d(objAttDef.Position.X, Double.Parse(strValue, CultureInfo.InvariantCulture), objAttDef.Position.Z)
           Case 30 : If objAttDef IsNot Nothing Then objAttDef.Position = New Point3d(objAttDef.Position.X, objAttDef.Position.Y, Double.Parse(strValue, CultureInfo.InvariantCulture))
+          Case 70 : If objAttDef IsNot Nothing Then objAttDef.Constant = (Integer.Parse(strValue.Trim, CultureInfo.InvariantCulture) And 2) <> 0
         End Select
       Loop
     End Sub

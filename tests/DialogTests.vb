@@ -62,6 +62,12 @@ Public Class DialogTests
       CallHandler(objDialog, "TXT_Preview_MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
       Assert.That(objDialog.TXT_Preview.SelectedText, [Is].EqualTo("3 12 22 32 C"))
       Assert.That(Columns(objDialog), [Is].EqualTo({"3", "12", "22", "32", "C"}))
+
+      objDialog.TXT_Filename.Text = WriteFile("lf.txt", ThreeLines.Replace(vbCrLf, vbLf))
+      Assert.That(Columns(objDialog), [Is].EqualTo({"1", "10", "20", "30", "A"}))
+      objDialog.TXT_Preview.Select(ThreeLines.IndexOf("22"), 0)
+      CallHandler(objDialog, "TXT_Preview_MouseClick", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+      Assert.That(Columns(objDialog), [Is].EqualTo({"3", "12", "22", "32", "C"}))
     End Using
   End Sub
 

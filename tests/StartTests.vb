@@ -121,6 +121,20 @@ Public Class StartTests
   End Sub
 
   <Test>
+  Public Sub LinesEndingInLfAloneAreReadOneByOne()
+    WriteBlock("PKT", "PNR", "-")
+    Assert.That(Start("1 10 20 30 A" & vbLf & "2 11 21 31 B" & vbLf, "PKT"), [Is].EqualTo({"Blocks inserted: 2"}))
+    Assert.That(ModelSpace(), [Is].EqualTo({"PKT (10,20,30) (1,1,1) PNR=1", "PKT (11,21,31) (1,1,1) PNR=2"}))
+  End Sub
+
+  <Test>
+  Public Sub ConstantAttributeGetsNoReference()
+    WriteFile("PKT.DWG", String.Join(vbCrLf, "0", "ATTDEF", "2", "PNR", "1", "-", "0", "ATTDEF", "2", "KIND", "1", "survey", "70", "2", "0", "EOF", ""))
+    Start("1 10 20 30 A", "PKT")
+    Assert.That(ModelSpace(), [Is].EqualTo({"PKT (10,20,30) (1,1,1) PNR=1"}))
+  End Sub
+
+  <Test>
   Public Sub NothingIsInsertedWithoutAFileOrValidPoints()
     Using objDialog As F_Main = OpenDialog()
       objDialog.TXT_Filename.Text = IO.Path.Combine(TestDir, "missing.txt")
