@@ -203,7 +203,7 @@ Public Class F_Main
 
                 strFile = Me.TXT_Filename.Text.Trim
                 If My.Computer.FileSystem.FileExists(strFile) Then
-                    ' The file is split on CR+LF or LF and blank lines are dropped, so strLinecount
+                    ' The file is split on CR+LF or LF and blank lines are dropped, so intLinecount
                     ' counts non-empty lines, not line numbers in the file.
                     strFileLines = My.Computer.FileSystem.ReadAllText(strFile).Split(New String() {vbCrLf, vbLf}, StringSplitOptions.RemoveEmptyEntries)
 
@@ -244,7 +244,7 @@ Public Class F_Main
             '----------------------------------------------------
             '## if PNR-column is present in ALL lines 
             '## OR, if CODE is used for blocknaming, then make it a mandatory value in line-check
-            Dim strLinecount As Integer = 0
+            Dim intLinecount As Integer = 0
             ' The indexes 0 and 4 are the "Point Number" and "Code" entries of the combo lists.
             ' Point number is required only when some column is mapped to it. Code is also
             ' required when it forms part of the block name.
@@ -254,7 +254,7 @@ Public Class F_Main
             '----------------------------------------------------
             '## go through lines
             For Each strLine As String In strFileLines
-                strLinecount += 1
+                intLinecount += 1
 
                 '## create new pntitem from line
                 Dim objPntItem As New PntItem(strLine, arrValueTypeIndexes)
@@ -262,7 +262,7 @@ Public Class F_Main
                 If objPntItem.isValid(boolPNR_isMandatory, boolCODE_isMandatory) Then
                     colPoints.Add(objPntItem)
                 Else
-                    TORTERIOMessaging.MessageAdd("Error evaluating point data in line " & strLinecount.ToString & ":" & vbCrLf & strLine, "TORTERIO.PntImport.F_Main.CMD_START_Click", Nothing, TORTERIOMessaging.MsgTypes.All, False, Nothing)
+                    TORTERIOMessaging.MessageAdd("Error evaluating point data in line " & intLinecount.ToString & ":" & vbCrLf & strLine, "TORTERIO.PntImport.F_Main.CMD_START_Click", Nothing, TORTERIOMessaging.MsgTypes.All, False, Nothing)
                 End If
             Next strLine
 
@@ -289,8 +289,8 @@ Public Class F_Main
                     objTrans = objActiveDoc.Database.TransactionManager.StartTransaction()
 
                     Dim objDb As Database = objActiveDoc.Database
-                    Dim objBt As BlockTableRecord
-                    objBt = AppLoad.TORTERIOAcToolsLocal.getModelSpace(objTrans, objDb, OpenMode.ForWrite)
+                    Dim objModelSpace As BlockTableRecord
+                    objModelSpace = AppLoad.TORTERIOAcToolsLocal.getModelSpace(objTrans, objDb, OpenMode.ForWrite)
 
                     Dim objLayerId As ObjectId = objActiveDoc.Database.Clayer
 
@@ -331,22 +331,22 @@ Public Class F_Main
                             objScale = New Scale3d(OverrideScaleFactor, OverrideScaleFactor, OverrideScaleFactor)
                         End If
 
-                        Dim intRotation As Double = 0
+                        Dim dblRotation As Double = 0
 
                         ' A failed insert returns an invalid ObjectId. It is logged below, the
                         ' loop goes on with the next point, and the remaining inserts are still
                         ' committed.
-                        Dim BlockRef0 As ObjectId = AppLoad.TORTERIOAcToolsLocal.BlockRefInsert(objTrans, objBt, strBlockName _
+                        Dim objBlockRefId As ObjectId = AppLoad.TORTERIOAcToolsLocal.BlockRefInsert(objTrans, objModelSpace, strBlockName _
                                                                                            , strBlockName, Pnt0 _
                                                                                            , objLayerId, objScale _
-                                                                                           , intRotation, True _
+                                                                                           , dblRotation, True _
                                                                                            , TORTERIOMessaging.MsgTypes.All)
 
-                        If BlockRef0.IsValid Then
+                        If objBlockRefId.IsValid Then
 
                             intInsCounter += 1
 
-                            Dim objBr As BlockReference = TryCast(objTrans.GetObject(BlockRef0, OpenMode.ForRead), BlockReference)
+                            Dim objBr As BlockReference = TryCast(objTrans.GetObject(objBlockRefId, OpenMode.ForRead), BlockReference)
 
                             If objBr IsNot Nothing AndAlso objBr.AttributeCollection IsNot Nothing Then
 

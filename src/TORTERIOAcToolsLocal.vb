@@ -100,7 +100,7 @@ Partial Public Class AppLoad
         ' Block-Data available to insert
         If BlockDefID.IsValid AndAlso Not BlockDefID.IsErased Then
           Dim BlockRef As BlockReference
-          Dim BlockiOS As BlockTableRecord
+          Dim WritableSpace As BlockTableRecord
 
           BlockRef = New BlockReference(InsPnt, BlockDefID)
 
@@ -115,15 +115,15 @@ Partial Public Class AppLoad
           End If
 
           ' set BlockTableRecord writeable
-          BlockiOS = Space
+          WritableSpace = Space
           ' Space may arrive open for read. It is reopened for write in the same transaction.
-          If Not BlockiOS.IsWriteEnabled Then
+          If Not WritableSpace.IsWriteEnabled Then
             ' open modelspace for write
-            BlockiOS = TrAct.GetObject(Space.ObjectId, OpenMode.ForWrite)
+            WritableSpace = TrAct.GetObject(Space.ObjectId, OpenMode.ForWrite)
           End If
 
           ' insert BlockReference
-          NewBlockID = BlockiOS.AppendEntity(BlockRef)
+          NewBlockID = WritableSpace.AppendEntity(BlockRef)
 
           ' insert AttributReferences (if AttributeDefinitions in Blocks are available)
           ' insert AttributReferences in current BlockReference
