@@ -8,7 +8,7 @@ Partial Public Class AppLoad
 #Region "Commands"
     <CommandMethod("BradeRex", "BradeRex_Load", CommandFlags.NoBlockEditor Or CommandFlags.NoPaperSpace)> _
     Public Shared Sub BradeRex_Load()
-      Dim LastMsgID As Long = TORTERIO.TORTERIOTools.TORTERIOMessaging.MessagesLastID(255)
+      Dim LastMsgID As Long = TORTERIO.TORTERIOTools.TORTERIOMessaging.MessagesLastID(MsgTypes.All)
 
       ' One form is kept across calls. A form that the user closed, and so disposed, is replaced
       ' by a new instance.
@@ -21,7 +21,7 @@ Partial Public Class AppLoad
         Autodesk.AutoCAD.ApplicationServices.Application.ShowModelessDialog(pAppForm)
       End If
 
-      If MessagesErrOccured(LastMsgID) Then TORTERIO.TORTERIOTools.TORTERIOMessaging.MessagesShow(LastMsgID, 255, Nothing, False, False)
+      If MessagesErrOccured(LastMsgID) Then TORTERIO.TORTERIOTools.TORTERIOMessaging.MessagesShow(LastMsgID, MsgTypes.All, Nothing, False, False)
     End Sub
 #End Region 'Commands
 

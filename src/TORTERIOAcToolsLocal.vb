@@ -37,7 +37,7 @@ Partial Public Class AppLoad
     ''' Nothing is committed here; the caller's transaction decides.
     ''' </summary>
     Friend Shared Function BlockRefInsert(ByRef TrAct As Transaction, ByRef Space As BlockTableRecord, ByVal Blockname As String, ByVal FileName As String, ByVal InsPnt As Point3d, ByVal LayerObjID As ObjectId, ByVal ScaleXYZ As Scale3d, ByVal Rotation As Double, _
-                                           Optional ByVal IncludeAttRefs As Boolean = True, Optional ByVal CriticalErrMsgType As MsgTypes = 255) As ObjectId
+                                           Optional ByVal IncludeAttRefs As Boolean = True, Optional ByVal CriticalErrMsgType As MsgTypes = MsgTypes.All) As ObjectId
       '...............................................................................................................................................................
       Dim NewBlockID As ObjectId = ObjectId.Null
       ' Return-Variable
